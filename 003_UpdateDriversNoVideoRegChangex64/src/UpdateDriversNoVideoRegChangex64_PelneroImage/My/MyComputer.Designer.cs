@@ -1,0 +1,17 @@
+using System.CodeDom.Compiler;
+using System.ComponentModel;
+using System.Diagnostics;
+
+namespace UpdateDriversNoVideoRegChangex64_PelneroImage.My
+{
+	[EditorBrowsable(EditorBrowsableState.Never)]
+	[GeneratedCode("MyTemplate", "8.0.0.0")]
+	internal class MyComputer : Microsoft.VisualBasic.Devices.Computer
+	{
+		[DebuggerHidden]
+		[EditorBrowsable(EditorBrowsableState.Never)]
+		public MyComputer()
+		{
+		}
+	}
+}
