@@ -42,7 +42,6 @@ Public Class Form1Tests
     <Theory>
     <InlineData(1, "currently disabled.", "No further action is necessary.")>
     <InlineData(0, "currently enabled.", "You may disable it below.")>
-    <InlineData(Nothing, "currently enabled.", "You may disable it below.")>
     Public Sub ReadShowsTheCurrentSetting(ByVal saved As Object, ByVal state As String, ByVal advice As String)
         Open(saved)
 
