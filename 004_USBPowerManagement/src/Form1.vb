@@ -52,10 +52,11 @@ Public Class Form1
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
-        ' A missing original value is written back as 0, not deleted.
+        ' Writes only where a button has changed the value: a missing original value is then written back as 0, not deleted.
+        Dim current As Object = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\usb", "DisableSelectiveSuspend", Nothing)
         If StockUSB = Nothing Then
-            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\usb", "DisableSelectiveSuspend", 0)
-        Else
+            If current IsNot Nothing Then My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\usb", "DisableSelectiveSuspend", 0)
+        ElseIf CStr(current) <> StockUSB Then
             ' Writes the saved value back as a DWord.
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\usb", "DisableSelectiveSuspend", StockUSB, RegistryValueKind.DWord)
         End If

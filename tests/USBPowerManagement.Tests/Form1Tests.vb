@@ -78,6 +78,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub CancelWithNothingChangedWritesNothing()
+        Open(Nothing)
+
+        Click("ButtonCancel")
+
+        Assert.Null(Registry.GetValue(Usb, Value, Nothing))
+        Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub OkClosesAndKeepsWhatWasWritten()
         Open(Nothing)
         Click("ButtonDisable")
