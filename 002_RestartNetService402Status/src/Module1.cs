@@ -16,8 +16,8 @@ namespace RestartNetService402Status
         public static void Main()
         {
             Console.WindowHeight = 5;
-            // 0x1d is 29 columns, the exact width of the banner lines below.
-            Console.WindowWidth = 0x1d;
+            // 29 columns, the exact width of the banner lines below.
+            Console.WindowWidth = 29;
             Console.Title = "Sample Vendor";
             Console.ForegroundColor = ConsoleColor.Green;
             Console.BackgroundColor = ConsoleColor.Black;
@@ -48,8 +48,8 @@ namespace RestartNetService402Status
                 controller.Start();
                 Console.WriteLine("The service has started...");
             }
-            // 0x3e8 is 1000 ms, which keeps the result on screen for a second before exit.
-            Thread.Sleep(0x3e8);
+            // Keeps the result on screen for a second before exit.
+            Thread.Sleep(1000);
         }
     }
 }
