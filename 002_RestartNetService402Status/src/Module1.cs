@@ -4,7 +4,6 @@ namespace RestartNetService402Status
     using Microsoft.VisualBasic.CompilerServices;
     using RestartNetService402Status.My;
     using System;
-    using System.Runtime.CompilerServices;
     using System.ServiceProcess;
     using System.Threading;
     using System.Windows.Forms;
@@ -27,7 +26,7 @@ namespace RestartNetService402Status
             ServiceController controller = new ServiceController("NET Service 4.02");
             // Check the registry first, because reading controller.Status for a service that is
             // not installed throws; creating the controller alone does not query the service.
-            if (RuntimeHelpers.GetObjectValue(MyProject.Computer.Registry.GetValue(@"HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\NET Service 4.02", "DisplayName", null)) == null)
+            if (MyProject.Computer.Registry.GetValue(@"HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\NET Service 4.02", "DisplayName", null) == null)
             {
                 Console.WriteLine("No Service found on system...");
                 MessageBox.Show("Capture service does not appear to be installed." + Environment.NewLine + "Please reinstall the service or contact support." + Environment.NewLine + "NO/detection NET Service 4.02 > YES/Standalone Install" + Environment.NewLine + "This utility will now exit. No changes have been made.", "Sample Vendor, LLC", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly);
