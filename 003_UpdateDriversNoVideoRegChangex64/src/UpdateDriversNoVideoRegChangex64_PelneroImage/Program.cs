@@ -57,19 +57,14 @@ namespace UpdateDriversNoVideoRegChangex64_PelneroImage
 			int activatedHue = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "ActivatedHue", null));
 			int brightness = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Brightness", null));
 			int contrast = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Contrast", null));
-			int deInterlace;
-			int activated;
-			int hideBadFrames;
-			int hideDeviceMsg;
-			int hue;
 			int saturation = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Saturation", null));
-			hue = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hue", null));
+			int hue = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hue", null));
 			int sharpness = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Sharpness", null));
-			deInterlace = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "DeInterlace", null));
+			int deInterlace = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "DeInterlace", null));
 			int startResolution = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "StartResolution", null));
-			activated = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Activated", null));
-			hideBadFrames = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hide Bad Frames", null));
-			hideDeviceMsg = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hide Device Msg", null));
+			int activated = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Activated", null));
+			int hideBadFrames = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hide Bad Frames", null));
+			int hideDeviceMsg = Conversions.ToInteger(My.MyProject.Computer.Registry.GetValue("HKEY_CURRENT_USER\\Software\\NetEmpiaCam\\VideoProcAmp", "Hide Device Msg", null));
 			// The pauses in this method only pace the console output for the user; nothing waits
 			// on them.
 			Thread.Sleep(250);
